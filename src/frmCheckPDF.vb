@@ -378,8 +378,8 @@ Public Class frmCheckPDF
             If filelist.Count = 0 Then
                 Exit Sub
             End If
-            Dim di As New IO.DirectoryInfo(strDir)
-            Dim fileinditions As IO.FileInfo() = di.GetFiles()
+            Dim di As New DirectoryInfo(strDir)
+            Dim fileinditions As FileInfo() = di.GetFiles()
 
             ' conn is a shared field, so it is opened only when closed and is always closed again
             ' in Finally.
@@ -395,7 +395,7 @@ Public Class frmCheckPDF
             sqlRemoveExstingFileDetail.Parameters.Add(New SqlParameter("@file_path", strDir))
             sqlRemoveExstingFileDetail.ExecuteNonQuery()
 
-            For Each fileind As IO.FileInfo In fileinditions
+            For Each fileind As FileInfo In fileinditions
                 Dim sqlAddFileDetail As SqlCommand = New SqlCommand("[AddParentFileDetail_Data]", conn)
                 sqlAddFileDetail.CommandType = CommandType.StoredProcedure
                 sqlAddFileDetail.Parameters.Add(New SqlParameter("@parent_folder", di.Name))
@@ -468,7 +468,7 @@ Public Class frmCheckPDF
             Dim caon As iTextSharp.text.pdf.PdfStamper
             caon = New iTextSharp.text.pdf.PdfStamper(said, myMemoryStream)
             caon.FormFlattening = True
-            caon.Writer.SetPdfVersion(iTextSharp.text.pdf.PdfWriter.PDF_VERSION_1_4)
+            caon.Writer.SetPdfVersion(iTextSharp.text.pdf.PdfWriter.PdfVersion14)
             ' Keeps myMemoryStream open after the stamper is closed so PDFsharp can still read
             ' from it.
             caon.Writer.CloseStream = False
