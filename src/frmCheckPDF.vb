@@ -88,9 +88,9 @@ Public Class frmCheckPDF
                     ' A file is skipped when the text of its attributes contains Hidden.
                     If smallfileinfo.Attributes.ToString.Contains(FileAttributes.Hidden.ToString) = True Then
                     Else
-                        ' The extension is taken as everything after the first dot, so a name with
-                        ' more than one dot does not match PDF.
-                        If UCase(file.Substring(file.IndexOf(".") + 1)) = "PDF" Then
+                        ' The extension is taken as everything after the last dot, compared in
+                        ' upper case.
+                        If UCase(file.Substring(file.LastIndexOf(".") + 1)) = "PDF" Then
                             ' The item text is the path relative to the clicked folder, and the
                             ' image key holds the full path. The viewer and the prev and next
                             ' buttons read that key as the file to open.

@@ -1,13 +1,5 @@
 Public Class FolderTreeTests
 
-    ''' <summary>Sets the root as the browse button does and loads the tree.</summary>
-    Private Shared Function LoadRoot(ByVal form As Form, ByVal root As String) As TreeView
-        CType(Member(form, "txt_directory"), TextBox).Text = root
-        SetField(form, "strStartPath", root)
-        CallPrivate(form, "load_Folder")
-        Return CType(Member(form, "trv_Folders"), TreeView)
-    End Function
-
     <Fact>
     Sub RootFolderFillsTreeWithSubfolders()
         Dim root = NewFolder("root")
@@ -36,6 +28,22 @@ Public Class FolderTreeTests
                 Assert.Equal(Path.Combine(root, "A", "A1"), nodeA1.Tag)
                 Assert.Equal("A1x", nodeA1.Nodes.Cast(Of TreeNode).Single().Text)
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Sub PdfSplitterFormLoadsRootAndListsAFolder()
+        Dim root = NewFolder("x.y", "root")
+        Dim folder = Path.Combine(root, "card")
+        Directory.CreateDirectory(folder)
+        WritePdf(Path.Combine(folder, "a.v2.PDF"), 1)
+        WritePdf(Path.Combine(folder, ".hidden.pdf"), 1)
+        File.WriteAllText(Path.Combine(folder, "notes.txt"), "x")
+        Using form As New frm_pdfSplitter()
+            ClickNode(form, LoadRoot(form, root).Nodes(0).Nodes(folder))
+            Dim list = CType(Member(form, "lstDirectoryInfo"), ListView)
+            Assert.Equal("a.v2.PDF", list.Items.Cast(Of ListViewItem).Single().Text)
+            Assert.Equal(folder, CType(Member(form, "txt_Folderurl"), TextBox).Text)
         End Using
     End Sub
 

@@ -28,4 +28,46 @@ Module FormAccess
         Return folder
     End Function
 
+    ''' <summary>Sets the root as the browse button does and loads the tree.</summary>
+    Function LoadRoot(ByVal form As Form, ByVal root As String) As TreeView
+        CType(Member(form, "txt_directory"), TextBox).Text = root
+        SetField(form, "strStartPath", root)
+        CallPrivate(form, "load_Folder")
+        Return CType(Member(form, "trv_Folders"), TreeView)
+    End Function
+
+    Sub ClickNode(ByVal form As Form, ByVal node As TreeNode)
+        CallPrivate(form, "trv_Folders_NodeMouseClick", node.TreeView, New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+    End Sub
+
+    Function ImageKeys(ByVal list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageKey).OrderBy(Function(k) k).ToArray()
+    End Function
+
+    Sub WritePdf(ByVal file As String, ByVal pages As Integer)
+        Using document As New PdfSharp.Pdf.PdfDocument()
+            For i = 1 To pages
+                document.AddPage()
+            Next
+            document.Save(file)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A bilevel Group 4 TIFF of three 64x48 pages: white, black, and black on its left half.
+    ''' libgdiplus can't write one (SaveAdd is not implemented), so its bytes stand here.
+    ''' </summary>
+    Sub WriteTiff(ByVal path As String)
+        File.WriteAllBytes(path, Convert.FromBase64String(
+            "SUkqABIAAAD///////8AEAEADgD+AAQAAQAAAAIAAAAAAQMAAQAAAEAAAAABAQMAAQAAADAAAAACAQMAAQAAAAEA" &
+            "AAADAQMAAQAAAAQAAAAGAQMAAQAAAAAAAAAKAQMAAQAAAAEAAAARAQQAAQAAAAgAAAASAQMAAQAAAAEAAAAVAQMA" &
+            "AQAAAAEAAAAWAQMAAQAAADAAAAAXAQQAAQAAAAkAAAAcAQMAAQAAAAEAAAApAQMAAgAAAAAAAwDUAAAAJqB4b///" &
+            "////////////+ACACAAOAP4ABAABAAAAAgAAAAABAwABAAAAQAAAAAEBAwABAAAAMAAAAAIBAwABAAAAAQAAAAMB" &
+            "AwABAAAABAAAAAYBAwABAAAAAAAAAAoBAwABAAAAAQAAABEBBAABAAAAwAAAABIBAwABAAAAAQAAABUBAwABAAAA" &
+            "AQAAABYBAwABAAAAMAAAABcBBAABAAAAEwAAABwBAwABAAAAAQAAACkBAwACAAAAAQADAJoBAAAmoNX/////////" &
+            "//////////////gAgAgOAP4ABAABAAAAAgAAAAABAwABAAAAQAAAAAEBAwABAAAAMAAAAAIBAwABAAAAAQAAAAMB" &
+            "AwABAAAABAAAAAYBAwABAAAAAAAAAAoBAwABAAAAAQAAABEBBAABAAAAggEAABIBAwABAAAAAQAAABUBAwABAAAA" &
+            "AQAAABYBAwABAAAAMAAAABcBBAABAAAAGAAAABwBAwABAAAAAQAAACkBAwACAAAAAgADAAAAAAA="))
+    End Sub
+
 End Module
