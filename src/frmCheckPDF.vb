@@ -335,6 +335,9 @@ Public Class frmCheckPDF
                 subDirectoryList.AddRange(subDirectories)
                 GetDirectories(s, subDirectoryList)
             Next
+            For Each folder As String In rootDirectoryList.ToArray().Concat(subDirectoryList.ToArray())
+                AddFileDetail(folder)
+            Next
             ' The message depends only on whether the root has subfolders.
             If directories.Length = 0 Then
                 MessageBox.Show("Files not available", "File Detail", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -400,8 +403,8 @@ Public Class frmCheckPDF
                 sqlAddFileDetail.CommandType = CommandType.StoredProcedure
                 sqlAddFileDetail.Parameters.Add(New SqlParameter("@parent_folder", di.Name))
                 sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_name", fileind.Name))
-                sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_path", fileind.DirectoryName & "\" & fileind.Name))
-                filestr_debug = fileind.DirectoryName & "\" & fileind.Name
+                sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_path", fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name))
+                filestr_debug = fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name
 
 
                 ' Only PDF and TIF files reach ExecuteNonQuery. For other extensions a parameter
@@ -410,7 +413,7 @@ Public Class frmCheckPDF
                     Dim pdofile As PdfDocument = Nothing
 
                     Try
-                        pdofile = Service_Card_Scraping.PdfSharp.Pdf.IO.CompatiblePdfReader.Open(fileind.DirectoryName & "\" & fileind.Name)
+                        pdofile = Service_Card_Scraping.PdfSharp.Pdf.IO.CompatiblePdfReader.Open(fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name)
                     Catch ex As Exception
                         ' When the open fails pdofile stays Nothing, so exactly one
                         ' @file_pagecount is added either way.
@@ -425,7 +428,7 @@ Public Class frmCheckPDF
                     Try
                         Dim img As Image = Nothing
                         Dim bmp As Bitmap = Nothing
-                        bmp = New Bitmap(fileind.DirectoryName & "\" & fileind.Name, False)
+                        bmp = New Bitmap(fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name, False)
                         img = bmp
                         ' For a multi-page TIFF the page frame count is the number of pages.
                         sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", img.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)))

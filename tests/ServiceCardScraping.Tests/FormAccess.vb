@@ -53,6 +53,23 @@ Module FormAccess
         End Using
     End Sub
 
+    ''' <summary>Runs action and closes each message box it opens, returning their messages.</summary>
+    Function Messages(ByVal action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Using closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick,
+                Sub()
+                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
+                        seen.Add(CStr(Member(box, "msgbox_text")))
+                        box.Close()
+                    Next
+                End Sub
+            closer.Start()
+            action()
+        End Using
+        Return seen
+    End Function
+
     ''' <summary>
     ''' A bilevel Group 4 TIFF of three 64x48 pages: white, black, and black on its left half.
     ''' libgdiplus can't write one (SaveAdd is not implemented), so its bytes stand here.
