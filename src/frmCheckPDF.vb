@@ -223,8 +223,9 @@ Public Class frmCheckPDF
                         ' The output is named from the source name up to its first dot plus the
                         ' 1-based chunk number. For example, card.pdf becomes card_1.pdf,
                         ' card_2.pdf and so on in the destination folder.
-                        dupcument.Save(txt_destinationFolder.Text.Trim & "\" & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf")
-                        Dim dupcument1 As Global.PdfSharp.Pdf.PdfDocument = Global.PdfSharp.Pdf.IO.PdfReader.Open(txt_destinationFolder.Text.Trim & "\" & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf", PdfDocumentOpenMode.InformationOnly)
+                        dupcument.Save(txt_destinationFolder.Text.Trim & Path.DirectorySeparatorChar & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf")
+                        Dim dupcument1 As Global.PdfSharp.Pdf.PdfDocument = Global.PdfSharp.Pdf.IO.PdfReader.Open(txt_destinationFolder.Text.Trim & Path.DirectorySeparatorChar & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf", PdfDocumentOpenMode.InformationOnly)
+                        AddsplitFileDetail(pdffilepath, dupcument1.FullPath, ExtractFilename(dupcument1.FullPath, True), dupcument1.PageCount)
 
                     End Using
                 Next
@@ -241,8 +242,8 @@ Public Class frmCheckPDF
     End Sub
 
     ''' <summary>
-    ''' Takes the text after the last backslash. Without the extension it keeps only the part before
-    ''' the first dot, so C:\x\card.v2.pdf gives card.
+    ''' Takes the text after the last directory separator. Without the extension it keeps only the
+    ''' part before the first dot, so C:\x\card.v2.pdf gives card.
     ''' </summary>
     Private Function ExtractFilename(ByVal StrPath As String, Optional ByVal WithExt As Boolean = False) As String
 
@@ -253,7 +254,7 @@ Public Class frmCheckPDF
 
         'Pick the last item from array result
 
-        StrFileName = Split(StrPath, "\")(UBound(Split(StrPath, "\")))
+        StrFileName = Split(StrPath, Path.DirectorySeparatorChar)(UBound(Split(StrPath, Path.DirectorySeparatorChar)))
         If WithExt = False Then
             'remove the extension
 
