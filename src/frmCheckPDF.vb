@@ -31,9 +31,9 @@ Public Class frmCheckPDF
         ' Tag holds the full path that BeforeExpand and the click handler list from.
         trv_Folders.Nodes(txt_directory.Text).Tag = txt_directory.Text
         For Each folder As String In My.Computer.FileSystem.GetDirectories(txt_directory.Text)
-            ' The key is the full path, and the text drops the root plus its trailing separator.
-            ' With C:\Cards and C:\Cards\A, Mid starts at 10 and gives A.
-            trv_Folders.Nodes(0).Nodes.Add(folder, Mid(folder, Len(txt_directory.Text) + 2))
+            ' The key is the full path, and the text is the folder's own name, so C:\Cards\A and
+            ' a drive root's C:\A both give A.
+            trv_Folders.Nodes(0).Nodes.Add(folder, ExtractFilename(folder, True))
             trv_Folders.Nodes(0).Nodes(folder).Tag = folder
         Next
 
@@ -63,12 +63,15 @@ Public Class frmCheckPDF
                 e.Node.Nodes(folder).Tag = dirinfo.FullName
 
                 ' Loading one level further down gives each child an expand marker when it has
-                ' subfolders.
-                For Each sub_folder As String In My.Computer.FileSystem.GetDirectories(e.Node.Nodes(folder).Tag)
-                    dirinfo = My.Computer.FileSystem.GetDirectoryInfo(sub_folder)
-                    e.Node.Nodes(folder).Nodes.Add(sub_folder, dirinfo.Name)
-                    e.Node.Nodes(folder).Nodes(sub_folder).Tag = dirinfo.FullName
-                Next
+                ' subfolders. A child that denies access gets none, and the next child is listed.
+                Try
+                    For Each sub_folder As String In My.Computer.FileSystem.GetDirectories(e.Node.Nodes(folder).Tag)
+                        dirinfo = My.Computer.FileSystem.GetDirectoryInfo(sub_folder)
+                        e.Node.Nodes(folder).Nodes.Add(sub_folder, dirinfo.Name)
+                        e.Node.Nodes(folder).Nodes(sub_folder).Tag = dirinfo.FullName
+                    Next
+                Catch ex As UnauthorizedAccessException
+                End Try
             Next
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -81,6 +84,8 @@ Public Class frmCheckPDF
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 lstDirectoryInfo.Items.Clear()
+                ' A new list starts with no item shown, so any item selected in it opens.
+                indexno = -1
                 txt_Folderurl.Text = e.Node.Tag
                 For Each file As String In My.Computer.FileSystem.GetFiles(e.Node.Tag)
                     Dim smallfileinfo As System.IO.FileInfo
@@ -91,10 +96,10 @@ Public Class frmCheckPDF
                         ' The extension is taken as everything after the last dot, compared in
                         ' upper case.
                         If UCase(file.Substring(file.LastIndexOf(".") + 1)) = "PDF" Then
-                            ' The item text is the path relative to the clicked folder, and the
-                            ' image key holds the full path. The viewer and the prev and next
-                            ' buttons read that key as the file to open.
-                            lstDirectoryInfo.Items.Add(file.Substring(Len(e.Node.Tag) + 1, Len(file) - Len(e.Node.Tag) - 1), file)
+                            ' The item text is the file name, and the image key holds the full
+                            ' path. The viewer and the prev and next buttons read that key as the
+                            ' file to open.
+                            lstDirectoryInfo.Items.Add(ExtractFilename(file, True), file)
                         End If
                     End If
                 Next
@@ -117,7 +122,7 @@ Public Class frmCheckPDF
         indexno = lstDirectoryInfo.FocusedItem.Index
         txt_fileurl.Focus()
 
-        lstDirectoryInfo.Items(0).Selected = True
+        lstDirectoryInfo.Items(indexno).Selected = True
 
 
     End Sub
@@ -280,6 +285,7 @@ Public Class frmCheckPDF
         FolderBrowserDialog1.Description = "Open File Dialog"
         If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
             txt_destinationFolder.Text = FolderBrowserDialog1.SelectedPath
+            indexno_d = -1
             refresh_Folder(txt_destinationFolder.Text.Trim, lstDestinationfiles)
         End If
     End Sub
@@ -294,7 +300,7 @@ Public Class frmCheckPDF
         indexno_d = lstDestinationfiles.FocusedItem.Index
         txt_fileurl.Focus()
 
-        lstDestinationfiles.Items(0).Selected = True
+        lstDestinationfiles.Items(indexno_d).Selected = True
 
     End Sub
 
@@ -336,7 +342,7 @@ Public Class frmCheckPDF
                 subDirectoryList.AddRange(subDirectories)
                 GetDirectories(s, subDirectoryList)
             Next
-            For Each folder As String In rootDirectoryList.ToArray().Concat(subDirectoryList.ToArray())
+            For Each folder As String In rootDirectoryList.ToArray().Concat(subDirectoryList.ToArray()).Distinct()
                 AddFileDetail(folder)
             Next
             ' The message depends only on whether the root has subfolders.
@@ -433,6 +439,7 @@ Public Class frmCheckPDF
                         img = bmp
                         ' For a multi-page TIFF the page frame count is the number of pages.
                         sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", img.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)))
+                        bmp.Dispose()
                     Catch ex As Exception
                         sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", 0))
                     End Try

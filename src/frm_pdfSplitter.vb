@@ -35,9 +35,9 @@ Public Class frm_pdfSplitter
         trv_Folders.Nodes.Item(txt_directory.Text).Tag = txt_directory.Text
 
         For Each Folder As String In My.Computer.FileSystem.GetDirectories(txt_directory.Text)
-            ' Strips the root path and its separator. For example, root "C:\Scans" is 8 chars, so
-            ' "C:\Scans\2020" is read from char 10, giving "2020".
-            trv_Folders.Nodes.Item(0).Nodes.Add(Folder, Mid(Folder, Len(txt_directory.Text) + 2))
+            ' The folder's own name, so "C:\Scans\2020" and a drive root's "C:\2020" both give
+            ' "2020".
+            trv_Folders.Nodes.Item(0).Nodes.Add(Folder, Path.GetFileName(Folder))
             trv_Folders.Nodes.Item(0).Nodes.Item(Folder).Tag = Folder
         Next
 
@@ -57,11 +57,15 @@ Public Class frm_pdfSplitter
                 e.Node.Nodes.Add(_Dir, _DirectoryInfo.Name)
                 e.Node.Nodes(_Dir).Tag = _DirectoryInfo.FullName
 
-                For Each _SubDir As String In My.Computer.FileSystem.GetDirectories(e.Node.Nodes(_Dir).Tag)
-                    _DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(_SubDir)
-                    e.Node.Nodes(_Dir).Nodes.Add(_SubDir, _DirectoryInfo.Name)
-                    e.Node.Nodes(_Dir).Nodes(_SubDir).Tag = _DirectoryInfo.FullName
-                Next
+                ' A child that denies access gets no expand mark, and the next child is listed.
+                Try
+                    For Each _SubDir As String In My.Computer.FileSystem.GetDirectories(e.Node.Nodes(_Dir).Tag)
+                        _DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(_SubDir)
+                        e.Node.Nodes(_Dir).Nodes.Add(_SubDir, _DirectoryInfo.Name)
+                        e.Node.Nodes(_Dir).Nodes(_SubDir).Tag = _DirectoryInfo.FullName
+                    Next
+                Catch ex As UnauthorizedAccessException
+                End Try
 
             Next
         Catch ex As Exception
@@ -90,8 +94,8 @@ Public Class frm_pdfSplitter
 
                     ' Case-insensitive extension check. A name without a dot is compared whole.
                     If UCase(_Files.Substring(_Files.LastIndexOf(".") + 1)) = "PDF" Then
-                        ' Removes the folder path and separator to show the bare file name.
-                        lstDirectoryInfo.Items.Add(_Files.Substring(Len(e.Node.Tag) + 1, Len(_Files) - Len(e.Node.Tag) - 1), _Files)
+                        ' Shows the bare file name.
+                        lstDirectoryInfo.Items.Add(Path.GetFileName(_Files), _Files)
 
                     End If
 

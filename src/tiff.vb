@@ -34,6 +34,7 @@ Public Class tiff
             CleanFile = True
         Catch Ex As Exception
             CleanFile = False
+            If newb IsNot Nothing Then newb.Dispose()
             MessageBox.Show(Ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 
@@ -54,6 +55,7 @@ Public Class tiff
                     PathToNewFile = TargetLocation & Newfilename & FileExtension
 
                     tempBitmap.Save(PathToNewFile)
+                    tempBitmap.Dispose()
                 Next
             End If
 
@@ -63,6 +65,8 @@ Public Class tiff
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Dim previous As System.Drawing.Image = TiffViewer1.Image
         TiffViewer1.Image = System.Drawing.Image.FromFile("C:\docs\8000Block.tif")
+        If previous IsNot Nothing Then previous.Dispose()
     End Sub
 End Class

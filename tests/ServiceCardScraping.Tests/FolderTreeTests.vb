@@ -5,12 +5,18 @@ Public Class FolderTreeTests
         Dim root = NewFolder("root")
         Directory.CreateDirectory(Path.Combine(root, "A"))
         Directory.CreateDirectory(Path.Combine(root, "B"))
-        Using form As New frmCheckPDF()
-            Dim tree = LoadRoot(form, root)
-            Assert.Equal(root, tree.Nodes(0).Text)
-            Assert.Equal({"A", "B"}, tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).OrderBy(Function(t) t).ToArray())
-            Assert.Equal(Path.Combine(root, "A"), tree.Nodes(0).Nodes(Path.Combine(root, "A")).Tag)
-        End Using
+        WritePdf(Path.Combine(root, "r.pdf"), 1)
+        ' A drive root comes from the dialog with its separator at the end.
+        For Each picked In {root, root & Path.DirectorySeparatorChar}
+            Using form As New frmCheckPDF()
+                Dim tree = LoadRoot(form, picked)
+                Assert.Equal(picked, tree.Nodes(0).Text)
+                Assert.Equal({"A", "B"}, tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).OrderBy(Function(t) t).ToArray())
+                Assert.Equal(Path.Combine(root, "A"), tree.Nodes(0).Nodes(Path.Combine(root, "A")).Tag)
+                ClickNode(form, tree.Nodes(0))
+                Assert.Equal("r.pdf", CType(Member(form, "lstDirectoryInfo"), ListView).Items.Cast(Of ListViewItem).Single().Text)
+            End Using
+        Next
     End Sub
 
     <Fact>
@@ -39,12 +45,19 @@ Public Class FolderTreeTests
         WritePdf(Path.Combine(folder, "a.v2.PDF"), 1)
         WritePdf(Path.Combine(folder, ".hidden.pdf"), 1)
         File.WriteAllText(Path.Combine(folder, "notes.txt"), "x")
-        Using form As New frm_pdfSplitter()
-            ClickNode(form, LoadRoot(form, root).Nodes(0).Nodes(folder))
-            Dim list = CType(Member(form, "lstDirectoryInfo"), ListView)
-            Assert.Equal("a.v2.PDF", list.Items.Cast(Of ListViewItem).Single().Text)
-            Assert.Equal(folder, CType(Member(form, "txt_Folderurl"), TextBox).Text)
-        End Using
+        WritePdf(Path.Combine(root, "r.pdf"), 1)
+        For Each picked In {root, root & Path.DirectorySeparatorChar}
+            Using form As New frm_pdfSplitter()
+                Dim tree = LoadRoot(form, picked)
+                Assert.Equal("card", tree.Nodes(0).Nodes(folder).Text)
+                Dim list = CType(Member(form, "lstDirectoryInfo"), ListView)
+                ClickNode(form, tree.Nodes(0))
+                Assert.Equal("r.pdf", list.Items.Cast(Of ListViewItem).Single().Text)
+                ClickNode(form, tree.Nodes(0).Nodes(folder))
+                Assert.Equal("a.v2.PDF", list.Items.Cast(Of ListViewItem).Single().Text)
+                Assert.Equal(folder, CType(Member(form, "txt_Folderurl"), TextBox).Text)
+            End Using
+        Next
     End Sub
 
 End Class

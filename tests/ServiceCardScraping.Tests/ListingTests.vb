@@ -1,8 +1,8 @@
 Public Class ListingTests
 
     ''' <summary>A card folder with three PDFs, a hidden PDF and a text file.</summary>
-    Private Shared Function CardFolder(ByVal root As String) As String
-        Dim folder = Path.Combine(root, "card")
+    Private Shared Function CardFolder(ByVal root As String, Optional ByVal name As String = "card") As String
+        Dim folder = Path.Combine(root, name)
         Directory.CreateDirectory(folder)
         WritePdf(Path.Combine(folder, "a.pdf"), 1)
         WritePdf(Path.Combine(folder, "b.PDF"), 1)
@@ -63,10 +63,18 @@ Public Class ListingTests
     Sub SelectingAPdfShowsItAndPrevNextStopAtTheEnds()
         Dim root = NewFolder("root")
         Dim folder = CardFolder(root)
+        Dim other = CardFolder(root, "other")
         Using form As New frmCheckPDF()
             form.Show()
-            ClickNode(form, LoadRoot(form, root).Nodes(0).Nodes(folder))
-            CheckStepping(form, CType(Member(form, "lstDirectoryInfo"), ListView), "btn_PREV_Click", "btn_next_Click")
+            Dim tree = LoadRoot(form, root)
+            ClickNode(form, tree.Nodes(0).Nodes(folder))
+            Dim list = CType(Member(form, "lstDirectoryInfo"), ListView)
+            CheckStepping(form, list, "btn_PREV_Click", "btn_next_Click")
+            ' The same place in another folder's list opens that folder's file.
+            SelectItem(list, 2)
+            ClickNode(form, tree.Nodes(0).Nodes(other))
+            SelectItem(list, 2)
+            Assert.Equal(list.Items(2).ImageKey, CType(Member(form, "txt_fileurl"), TextBox).Text)
         End Using
     End Sub
 
