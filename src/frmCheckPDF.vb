@@ -88,10 +88,10 @@ Public Class frmCheckPDF
                 indexno = -1
                 txt_Folderurl.Text = e.Node.Tag
                 For Each file As String In My.Computer.FileSystem.GetFiles(e.Node.Tag)
-                    Dim smallfileinfo As System.IO.FileInfo
-                    smallfileinfo = My.Computer.FileSystem.GetFileInfo(file)
+                    Dim fileinfo As System.IO.FileInfo
+                    fileinfo = My.Computer.FileSystem.GetFileInfo(file)
                     ' A file is skipped when the text of its attributes contains Hidden.
-                    If smallfileinfo.Attributes.ToString.Contains(FileAttributes.Hidden.ToString) = True Then
+                    If fileinfo.Attributes.ToString.Contains(FileAttributes.Hidden.ToString) = True Then
                     Else
                         ' The extension is taken as everything after the last dot, compared in
                         ' upper case.
@@ -201,36 +201,36 @@ Public Class frmCheckPDF
                 ' = 3, remainder 1, so 4 files. A value of 0 pages per file makes Mod throw, and
                 ' the outer Catch reports it.
                 Dim totalpages As Integer = (document.PageCount - (document.PageCount Mod splitpages)) / splitpages
-                Dim remaingingpages As Integer = document.PageCount Mod splitpages
-                If remaingingpages > 0 Then
+                Dim remainingpages As Integer = document.PageCount Mod splitpages
+                If remainingpages > 0 Then
                     totalpages = totalpages + 1
                 End If
                 For i = 1 To totalpages
-                    Using dupcument As New Global.PdfSharp.Pdf.PdfDocument
+                    Using splitdocument As New Global.PdfSharp.Pdf.PdfDocument
 
-                        dupcument.Version = document.Version
+                        splitdocument.Version = document.Version
 
                         ' Only the last file gets the leftover pages. With 7 pages by 2, files _1
                         ' to _3 hold 2 pages each and _4 holds 1.
-                        If i = totalpages And remaingingpages > 0 Then
-                            For j = 1 To remaingingpages
+                        If i = totalpages And remainingpages > 0 Then
+                            For j = 1 To remainingpages
                                 ' Interlocked.Increment returns the already incremented value, and
                                 ' pagenumber - 1 is read after it, so Max always yields that new
                                 ' value. This acts as a pre-increment, and starting at -1 the
                                 ' first page taken is index 0.
-                                dupcument.AddPage(document.Pages(System.Math.Max(Threading.Interlocked.Increment(pagenumber), pagenumber - 1)))
+                                splitdocument.AddPage(document.Pages(System.Math.Max(Threading.Interlocked.Increment(pagenumber), pagenumber - 1)))
                             Next
                         Else
                             For j = 1 To splitpages
-                                dupcument.AddPage(document.Pages(System.Math.Max(Threading.Interlocked.Increment(pagenumber), pagenumber - 1)))
+                                splitdocument.AddPage(document.Pages(System.Math.Max(Threading.Interlocked.Increment(pagenumber), pagenumber - 1)))
                             Next
                         End If
                         ' The output is named from the source name up to its first dot plus the
                         ' 1-based chunk number. For example, card.pdf becomes card_1.pdf,
                         ' card_2.pdf and so on in the destination folder.
-                        dupcument.Save(txt_destinationFolder.Text.Trim & Path.DirectorySeparatorChar & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf")
-                        Dim dupcument1 As Global.PdfSharp.Pdf.PdfDocument = Global.PdfSharp.Pdf.IO.PdfReader.Open(txt_destinationFolder.Text.Trim & Path.DirectorySeparatorChar & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf", PdfDocumentOpenMode.InformationOnly)
-                        AddsplitFileDetail(pdffilepath, dupcument1.FullPath, ExtractFilename(dupcument1.FullPath, True), dupcument1.PageCount)
+                        splitdocument.Save(txt_destinationFolder.Text.Trim & Path.DirectorySeparatorChar & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf")
+                        Dim savedsplitdocument As Global.PdfSharp.Pdf.PdfDocument = Global.PdfSharp.Pdf.IO.PdfReader.Open(txt_destinationFolder.Text.Trim & Path.DirectorySeparatorChar & ExtractFilename(pdffilepath, False) & "_" & i & ".pdf", PdfDocumentOpenMode.InformationOnly)
+                        AddsplitFileDetail(pdffilepath, savedsplitdocument.FullPath, ExtractFilename(savedsplitdocument.FullPath, True), savedsplitdocument.PageCount)
 
                     End Using
                 Next
@@ -389,7 +389,7 @@ Public Class frmCheckPDF
                 Exit Sub
             End If
             Dim di As New DirectoryInfo(strDir)
-            Dim fileinditions As FileInfo() = di.GetFiles()
+            Dim fileinfos As FileInfo() = di.GetFiles()
 
             ' conn is a shared field, so it is opened only when closed and is always closed again
             ' in Finally.
@@ -405,37 +405,37 @@ Public Class frmCheckPDF
             sqlRemoveExstingFileDetail.Parameters.Add(New SqlParameter("@file_path", strDir))
             sqlRemoveExstingFileDetail.ExecuteNonQuery()
 
-            For Each fileind As FileInfo In fileinditions
+            For Each fileinfo As FileInfo In fileinfos
                 Dim sqlAddFileDetail As SqlCommand = New SqlCommand("[AddParentFileDetail_Data]", conn)
                 sqlAddFileDetail.CommandType = CommandType.StoredProcedure
                 sqlAddFileDetail.Parameters.Add(New SqlParameter("@parent_folder", di.Name))
-                sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_name", fileind.Name))
-                sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_path", fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name))
-                filestr_debug = fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name
+                sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_name", fileinfo.Name))
+                sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_path", fileinfo.DirectoryName & Path.DirectorySeparatorChar & fileinfo.Name))
+                filestr_debug = fileinfo.DirectoryName & Path.DirectorySeparatorChar & fileinfo.Name
 
 
                 ' Only PDF and TIF files reach ExecuteNonQuery. For other extensions a parameter
                 ' is added but no row is written.
-                If UCase(fileind.Extension) = ".PDF" Then
-                    Dim pdofile As PdfDocument = Nothing
+                If UCase(fileinfo.Extension) = ".PDF" Then
+                    Dim pdffile As PdfDocument = Nothing
 
                     Try
-                        pdofile = Service_Card_Scraping.PdfSharp.Pdf.IO.CompatiblePdfReader.Open(fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name)
+                        pdffile = Service_Card_Scraping.PdfSharp.Pdf.IO.CompatiblePdfReader.Open(fileinfo.DirectoryName & Path.DirectorySeparatorChar & fileinfo.Name)
                     Catch ex As Exception
-                        ' When the open fails pdofile stays Nothing, so exactly one
+                        ' When the open fails pdffile stays Nothing, so exactly one
                         ' @file_pagecount is added either way.
                         sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", 0))
                     End Try
 
-                    If pdofile IsNot Nothing Then
-                        sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", pdofile.PageCount))
+                    If pdffile IsNot Nothing Then
+                        sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", pdffile.PageCount))
                     End If
                     sqlAddFileDetail.ExecuteNonQuery()
-                ElseIf UCase(fileind.Extension) = ".TIF" Then
+                ElseIf UCase(fileinfo.Extension) = ".TIF" Then
                     Try
                         Dim img As Image = Nothing
                         Dim bmp As Bitmap = Nothing
-                        bmp = New Bitmap(fileind.DirectoryName & Path.DirectorySeparatorChar & fileind.Name, False)
+                        bmp = New Bitmap(fileinfo.DirectoryName & Path.DirectorySeparatorChar & fileinfo.Name, False)
                         img = bmp
                         ' For a multi-page TIFF the page frame count is the number of pages.
                         sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", img.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)))
@@ -475,15 +475,15 @@ Public Class frmCheckPDF
         Catch ex As PdfReaderException
             sourceStream.Position = 0
             Dim myMemoryStream As System.IO.MemoryStream = New System.IO.MemoryStream()
-            Dim said As iTextSharp.text.pdf.PdfReader = New iTextSharp.text.pdf.PdfReader(sourceStream)
-            Dim caon As iTextSharp.text.pdf.PdfStamper
-            caon = New iTextSharp.text.pdf.PdfStamper(said, myMemoryStream)
-            caon.FormFlattening = True
-            caon.Writer.SetPdfVersion(iTextSharp.text.pdf.PdfWriter.PdfVersion14)
+            Dim reader As iTextSharp.text.pdf.PdfReader = New iTextSharp.text.pdf.PdfReader(sourceStream)
+            Dim stamper As iTextSharp.text.pdf.PdfStamper
+            stamper = New iTextSharp.text.pdf.PdfStamper(reader, myMemoryStream)
+            stamper.FormFlattening = True
+            stamper.Writer.SetPdfVersion(iTextSharp.text.pdf.PdfWriter.PdfVersion14)
             ' Keeps myMemoryStream open after the stamper is closed so PDFsharp can still read
             ' from it.
-            caon.Writer.CloseStream = False
-            caon.Close()
+            stamper.Writer.CloseStream = False
+            stamper.Close()
             document = Global.PdfSharp.Pdf.IO.PdfReader.Open(myMemoryStream, PdfDocumentOpenMode.Import)
 
         End Try
