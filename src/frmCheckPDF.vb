@@ -196,6 +196,7 @@ Public Class frmCheckPDF
             Using document As Global.PdfSharp.Pdf.PdfDocument = Global.PdfSharp.Pdf.IO.PdfReader.Open(pdffilepath, Global.PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
 
 
+                ' Raised by one before each page is taken, so the first page is index 0.
                 Dim pagenumber As Integer = -1
                 ' Whole chunks plus one for any leftover. With 7 pages and 2 per file: (7 - 1) / 2
                 ' = 3, remainder 1, so 4 files. A value of 0 pages per file makes Mod throw, and
@@ -214,15 +215,13 @@ Public Class frmCheckPDF
                         ' to _3 hold 2 pages each and _4 holds 1.
                         If i = totalpages And remainingpages > 0 Then
                             For j = 1 To remainingpages
-                                ' Interlocked.Increment returns the already incremented value, and
-                                ' pagenumber - 1 is read after it, so Max always yields that new
-                                ' value. This acts as a pre-increment, and starting at -1 the
-                                ' first page taken is index 0.
-                                splitdocument.AddPage(document.Pages(System.Math.Max(Threading.Interlocked.Increment(pagenumber), pagenumber - 1)))
+                                pagenumber = pagenumber + 1
+                                splitdocument.AddPage(document.Pages(pagenumber))
                             Next
                         Else
                             For j = 1 To splitpages
-                                splitdocument.AddPage(document.Pages(System.Math.Max(Threading.Interlocked.Increment(pagenumber), pagenumber - 1)))
+                                pagenumber = pagenumber + 1
+                                splitdocument.AddPage(document.Pages(pagenumber))
                             Next
                         End If
                         ' The output is named from the source name up to its first dot plus the
