@@ -74,7 +74,7 @@ Public Class frmCheckPDF
                 End Try
             Next
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -105,7 +105,7 @@ Public Class frmCheckPDF
                 Next
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -115,8 +115,8 @@ Public Class frmCheckPDF
         ' The viewer reloads only when the focused item changes. indexno also serves as the
         ' position for the prev and next buttons.
         If indexno <> lstDirectoryInfo.FocusedItem.Index Then
-            txt_fileurl.Text = lstDirectoryInfo.Items(lstDirectoryInfo.FocusedItem.Index).ImageKey.ToString
-            Me.AxAcroPDFViewer.LoadFile(lstDirectoryInfo.Items(lstDirectoryInfo.FocusedItem.Index).ImageKey.ToString)
+            txt_fileurl.Text = lstDirectoryInfo.Items(lstDirectoryInfo.FocusedItem.Index).ImageKey
+            Me.AxAcroPDFViewer.LoadFile(lstDirectoryInfo.Items(lstDirectoryInfo.FocusedItem.Index).ImageKey)
 
         End If
         indexno = lstDirectoryInfo.FocusedItem.Index
@@ -138,20 +138,19 @@ Public Class frmCheckPDF
         Try
             dirbox.Items.Clear()
             Dim fileinfo As System.IO.FileInfo
-            Dim chk_dir As String = path
             For Each file As String In My.Computer.FileSystem.GetFiles(path)
                 fileinfo = My.Computer.FileSystem.GetFileInfo(file)
                 If fileinfo.Attributes.ToString.Contains(FileAttributes.Hidden.ToString) = True Then
                 Else
                     ' Extension includes the dot and is compared in upper case, so .pdf and .PDF
                     ' both match.
-                    If UCase(fileinfo.Extension.ToString) = ".PDF" Then
+                    If UCase(fileinfo.Extension) = ".PDF" Then
                         dirbox.Items.Add(ExtractFilename(file, True), file)
                     End If
                 End If
             Next
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -160,8 +159,8 @@ Public Class frmCheckPDF
         ' Stops at the last item, and the file path comes from the item's image key.
         If indexno < lstDirectoryInfo.Items.Count - 1 Then
             indexno = indexno + 1
-            txt_fileurl.Text = lstDirectoryInfo.Items(indexno).ImageKey.ToString
-            Me.AxAcroPDFViewer.LoadFile(lstDirectoryInfo.Items(indexno).ImageKey.ToString)
+            txt_fileurl.Text = lstDirectoryInfo.Items(indexno).ImageKey
+            Me.AxAcroPDFViewer.LoadFile(lstDirectoryInfo.Items(indexno).ImageKey)
         End If
     End Sub
 
@@ -239,9 +238,9 @@ Public Class frmCheckPDF
             ' Reloads the destination list so the new files show.
             refresh_Folder(txt_destinationFolder.Text.Trim, lstDestinationfiles)
         Catch ex As Global.PdfSharp.Pdf.IO.PdfReaderException
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -273,8 +272,8 @@ Public Class frmCheckPDF
         ' Stops at item 0.
         If indexno > 0 Then
             indexno = indexno - 1
-            txt_fileurl.Text = lstDirectoryInfo.Items(indexno).ImageKey.ToString
-            Me.AxAcroPDFViewer.LoadFile(lstDirectoryInfo.Items(indexno).ImageKey.ToString)
+            txt_fileurl.Text = lstDirectoryInfo.Items(indexno).ImageKey
+            Me.AxAcroPDFViewer.LoadFile(lstDirectoryInfo.Items(indexno).ImageKey)
         End If
     End Sub
 
@@ -292,8 +291,8 @@ Public Class frmCheckPDF
         ' This also sets txt_fileurl, so Split works on a destination file when that list was used
         ' last.
         If indexno_d <> lstDestinationfiles.FocusedItem.Index Then
-            txt_fileurl.Text = lstDestinationfiles.Items(lstDestinationfiles.FocusedItem.Index).ImageKey.ToString
-            Me.AxAcroPDFViewer.LoadFile(lstDestinationfiles.Items(lstDestinationfiles.FocusedItem.Index).ImageKey.ToString)
+            txt_fileurl.Text = lstDestinationfiles.Items(lstDestinationfiles.FocusedItem.Index).ImageKey
+            Me.AxAcroPDFViewer.LoadFile(lstDestinationfiles.Items(lstDestinationfiles.FocusedItem.Index).ImageKey)
 
         End If
         indexno_d = lstDestinationfiles.FocusedItem.Index
@@ -307,8 +306,8 @@ Public Class frmCheckPDF
         ' Steps back through the destination list and stops at item 0.
         If indexno_d > 0 Then
             indexno_d = indexno_d - 1
-            txt_fileurl.Text = lstDestinationfiles.Items(indexno_d).ImageKey.ToString
-            Me.AxAcroPDFViewer.LoadFile(lstDestinationfiles.Items(indexno_d).ImageKey.ToString)
+            txt_fileurl.Text = lstDestinationfiles.Items(indexno_d).ImageKey
+            Me.AxAcroPDFViewer.LoadFile(lstDestinationfiles.Items(indexno_d).ImageKey)
         End If
     End Sub
 
@@ -316,8 +315,8 @@ Public Class frmCheckPDF
         ' Steps forward through the destination list and stops at the last item.
         If indexno_d < lstDestinationfiles.Items.Count - 1 Then
             indexno_d = indexno_d + 1
-            txt_fileurl.Text = lstDestinationfiles.Items(indexno_d).ImageKey.ToString
-            Me.AxAcroPDFViewer.LoadFile(lstDestinationfiles.Items(indexno_d).ImageKey.ToString)
+            txt_fileurl.Text = lstDestinationfiles.Items(indexno_d).ImageKey
+            Me.AxAcroPDFViewer.LoadFile(lstDestinationfiles.Items(indexno_d).ImageKey)
         End If
 
     End Sub
@@ -336,7 +335,7 @@ Public Class frmCheckPDF
             ' rootDirectoryList and subDirectoryList are fields that nothing here clears, so they
             ' keep growing across clicks.
             rootDirectoryList.AddRange(directories)
-            For Each s As [String] In directories
+            For Each s As String In directories
                 subDirectories = Directory.GetDirectories(s)
                 subDirectoryList.AddRange(subDirectories)
                 GetDirectories(s, subDirectoryList)
@@ -352,7 +351,7 @@ Public Class frmCheckPDF
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             ' Restores the cursor even when the scan throws.
@@ -366,10 +365,10 @@ Public Class frmCheckPDF
     ''' </summary>
     Sub GetDirectories(ByVal subStartPath As String, ByRef DirectoryList As ArrayList)
 
-        Dim subDirectories As [String]() = Directory.GetDirectories(subStartPath)
+        Dim subDirectories As String() = Directory.GetDirectories(subStartPath)
         subDirectoryList.AddRange(subDirectories)
 
-        For Each foldername As [String] In subDirectories
+        For Each foldername As String In subDirectories
             GetDirectories(foldername, subDirectoryList)
         Next
     End Sub
@@ -432,12 +431,10 @@ Public Class frmCheckPDF
                     sqlAddFileDetail.ExecuteNonQuery()
                 ElseIf UCase(fileinfo.Extension) = ".TIF" Then
                     Try
-                        Dim img As Image = Nothing
                         Dim bmp As Bitmap = Nothing
                         bmp = New Bitmap(fileinfo.DirectoryName & Path.DirectorySeparatorChar & fileinfo.Name, False)
-                        img = bmp
                         ' For a multi-page TIFF the page frame count is the number of pages.
-                        sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", img.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)))
+                        sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", bmp.GetFrameCount(System.Drawing.Imaging.FrameDimension.Page)))
                         bmp.Dispose()
                     Catch ex As Exception
                         sqlAddFileDetail.Parameters.Add(New SqlParameter("@file_pagecount", 0))
@@ -451,7 +448,7 @@ Public Class frmCheckPDF
         Catch ex As Exception
             ' filestr_debug names the last file reached, so the message shows where it stopped.
             ' Any error here ends the loop for the remaining files.
-            MessageBox.Show(ex.Message.ToString & filestr_debug, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message & filestr_debug, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If conn.State = Data.ConnectionState.Open Then
                 conn.Close()
@@ -508,7 +505,7 @@ Public Class frmCheckPDF
             sqlAddSplitFileDetail.ExecuteNonQuery()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If conn.State = Data.ConnectionState.Open Then
                 conn.Close()

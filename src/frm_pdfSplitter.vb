@@ -70,7 +70,7 @@ Public Class frm_pdfSplitter
             Next
         Catch ex As Exception
             ' Nodes added before the failure stay in the tree.
-            MessageBox.Show(ex.Message.ToString(), "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -104,7 +104,7 @@ Public Class frm_pdfSplitter
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString(), "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -13,7 +13,6 @@ Public Class tiff
         Dim PatchFileName As String
         Dim pagecount As Integer
         Dim counter As Integer
-        Dim NewImage As System.Drawing.Image = Nothing
         Dim newb As System.Drawing.Bitmap = Nothing
         Dim PathToNewFile As String
         Dim CleanFile As Boolean
@@ -27,8 +26,7 @@ Public Class tiff
 
         Try
             newb = New Bitmap(PatchArrayFilename, False)
-            NewImage = newb
-            pagecount = NewImage.GetFrameCount(FrameDimension.Page)
+            pagecount = newb.GetFrameCount(FrameDimension.Page)
             ' Only reached when the file opened and its page count was read; otherwise nothing is
             ' written.
             CleanFile = True
@@ -39,9 +37,8 @@ Public Class tiff
         End Try
 
         If CleanFile = True Then
-            ' Nothing for an Integer compares as 0, so a file reporting no pages writes nothing
-            ' but is still disposed below.
-            If pagecount <> Nothing Then
+            ' A file reporting no pages writes nothing but is still disposed below.
+            If pagecount <> 0 Then
                 For counter = 0 To (pagecount - 1)
 
                     ' A fresh GUID per page stops pages overwriting each other or files from
@@ -50,8 +47,8 @@ Public Class tiff
 
                     ' Selecting the page first makes it the current frame for the Clone and Save
                     ' below.
-                    NewImage.SelectActiveFrame(FrameDimension.Page, counter)
-                    Dim tempBitmap As Bitmap = NewImage.Clone
+                    newb.SelectActiveFrame(FrameDimension.Page, counter)
+                    Dim tempBitmap As Bitmap = newb.Clone
                     PathToNewFile = TargetLocation & Newfilename & FileExtension
 
                     tempBitmap.Save(PathToNewFile)
@@ -59,7 +56,6 @@ Public Class tiff
                 Next
             End If
 
-            NewImage.Dispose()
             newb.Dispose()
         End If
     End Sub
