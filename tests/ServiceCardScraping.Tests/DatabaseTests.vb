@@ -1,4 +1,4 @@
-''' <summary>Jobs 6 and 7, which record files through the SQL Server stand-in.</summary>
+''' <summary>Split and Sync, which record files through the SQL Server stand-in.</summary>
 Public Class DatabaseTests
     Implements IClassFixture(Of StandIn)
 
